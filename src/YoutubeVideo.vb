@@ -32,9 +32,9 @@ Public Class YoutubeVideo
 			Do
 				temp = sr.ReadLine
 				If InStr(temp, "watch_fullscreen", vbTextCompare) > 0 Then
-					' "watch_fullscreen" is 16 characters, so the parameters start right after it
+					' "watch_fullscreen" and its "?" are 17 characters, so the parameters start right after them
 					' and run up to "&title".
-					info = Mid(temp, InStr(temp, "watch_fullscreen", vbTextCompare) + 16, InStr(temp, "&title", vbTextCompare) - (InStr(temp, "watch_fullscreen", vbTextCompare) + 16))
+					info = Mid(temp, InStr(temp, "watch_fullscreen", vbTextCompare) + 17, InStr(temp, "&title", vbTextCompare) - (InStr(temp, "watch_fullscreen", vbTextCompare) + 17))
 					' Adding 7 skips "&title=" to reach the title text.
 					link = Mid(temp, InStr(temp, "&title", vbTextCompare) + 7)
 					' Drops the line's last two characters, which follow the title.
