@@ -6,7 +6,8 @@ Module VideoSite
 	Sub Main(ByVal args() As String)
 		Dim videos As New Dictionary(Of String, String())
 		For Each line As String In IO.File.ReadAllLines(If(args.Length > 0, args(0), "videos.txt"))
-			videos(Split(line, vbTab)(0)) = Split(line, vbTab)
+			Dim fields() As String = Split(line, vbTab)
+			videos(fields(0)) = fields
 		Next
 		Dim listener As New Net.HttpListener
 		listener.Prefixes.Add("http://localhost:8080/")
