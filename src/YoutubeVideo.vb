@@ -55,6 +55,8 @@ Public Class YoutubeVideo
 			Return fi
 		Catch ex As Exception
 			MsgBox(ex.ToString)
+			fi.Url = "error"
+			Return fi
 		Finally
 			If Not sr Is Nothing Then sr.Close()
 			If Not stream Is Nothing Then stream.Close()

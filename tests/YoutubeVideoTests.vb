@@ -29,6 +29,12 @@ Public Class YoutubeVideoTests
 	<Fact>
 	Public Sub PageWithoutVideoIsError()
 		Assert.Equal("error", New YoutubeVideo().FindVideo(PageAddress("<p>This video is not available.</p>")).Url)
+		' A line that names the video but holds no title: the error box is closed, and the page is still reported.
+		Dim closer As New System.Windows.Forms.Timer With {.Interval = 500}
+		AddHandler closer.Tick, Sub() System.Windows.Forms.Application.OpenForms(0).Close()
+		closer.Start()
+		Assert.Equal("error", New YoutubeVideo().FindVideo(PageAddress("'/watch_fullscreen?video_id=abc';")).Url)
+		closer.Stop()
 	End Sub
 
 	<Fact>
