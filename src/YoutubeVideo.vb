@@ -16,7 +16,6 @@ Public Class YoutubeVideo
 		Dim stream As Stream = Nothing
 		Dim fi As New FileInfo
 		Try
-			Dim comma As String = Chr(34)
 			Dim wc As New WebClient
 			Try
 				stream = wc.OpenRead(Url)
