@@ -27,7 +27,7 @@ Public Class YoutubeVideo
 			sr = New StreamReader(stream, Encoding.UTF8, False)
 			Dim info As String = ""
 			Dim temp As String = ""
-			Dim link As String = ""
+			Dim title As String = ""
 			Do
 				temp = sr.ReadLine
 				If InStr(temp, "watch_fullscreen", vbTextCompare) > 0 Then
@@ -35,10 +35,10 @@ Public Class YoutubeVideo
 					' and run up to "&title".
 					info = Mid(temp, InStr(temp, "watch_fullscreen", vbTextCompare) + 17, InStr(temp, "&title", vbTextCompare) - (InStr(temp, "watch_fullscreen", vbTextCompare) + 17))
 					' Adding 7 skips "&title=" to reach the title text.
-					link = Mid(temp, InStr(temp, "&title", vbTextCompare) + 7)
+					title = Mid(temp, InStr(temp, "&title", vbTextCompare) + 7)
 					' Drops the line's last two characters, which follow the title.
-					link = Mid(link, 1, Len(link) - 2)
-					fi.Title = Me.FixString(link)
+					title = Mid(title, 1, Len(title) - 2)
+					fi.Title = Me.FixString(title)
 				End If
 				' Reading stops at this flag, so a title or parameters later in the page are never
 				' picked up.
