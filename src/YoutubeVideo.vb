@@ -26,23 +26,23 @@ Public Class YoutubeVideo
 			End Try
 			sr = New StreamReader(stream, Encoding.UTF8, False)
 			Dim info As String = ""
-			Dim temp As String = ""
+			Dim line As String = ""
 			Dim title As String = ""
 			Do
-				temp = sr.ReadLine
-				If InStr(temp, "watch_fullscreen", vbTextCompare) > 0 Then
+				line = sr.ReadLine
+				If InStr(line, "watch_fullscreen", vbTextCompare) > 0 Then
 					' "watch_fullscreen" and its "?" are 17 characters, so the parameters start right after them
 					' and run up to "&title".
-					info = Mid(temp, InStr(temp, "watch_fullscreen", vbTextCompare) + 17, InStr(temp, "&title", vbTextCompare) - (InStr(temp, "watch_fullscreen", vbTextCompare) + 17))
+					info = Mid(line, InStr(line, "watch_fullscreen", vbTextCompare) + 17, InStr(line, "&title", vbTextCompare) - (InStr(line, "watch_fullscreen", vbTextCompare) + 17))
 					' Adding 7 skips "&title=" to reach the title text.
-					title = Mid(temp, InStr(temp, "&title", vbTextCompare) + 7)
+					title = Mid(line, InStr(line, "&title", vbTextCompare) + 7)
 					' Drops the line's last two characters, which follow the title.
 					title = Mid(title, 1, Len(title) - 2)
 					fi.Title = Me.FixString(title)
 				End If
 				' Reading stops at this flag, so a title or parameters later in the page are never
 				' picked up.
-				If InStr(LCase(temp), "inappropriate for some users", vbTextCompare) > 0 Then
+				If InStr(LCase(line), "inappropriate for some users", vbTextCompare) > 0 Then
 					fi.Adult = True
 					Exit Do
 				End If
